@@ -1,0 +1,71 @@
+Imports System.Reflection
+
+' Drives the program's own forms as the tests need: their private members by reflection, USB
+' mode as a stick would give it, and modal dialogs from a timer.
+Module FormDriver
+
+    Private Const Members As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+
+    ' A Form1 that has been shown and loaded
+    Function StartForm() As DateCalc.Form1
+        Dim form As New DateCalc.Form1
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    ' Puts a loaded form into USB mode on a new temporary folder, which it returns
+    Function UsbMode(ByVal form As DateCalc.Form1) As String
+        Dim drive As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName()) & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(drive)
+        SetField(form, "startLocation", "USB")
+        SetField(form, "myDrive", drive)
+        form.LogCheckBox.Enabled = True
+        form.baseCheckBox.Enabled = True
+        form.deleteToolStripMenuItem.Enabled = True
+        Return drive
+    End Function
+
+    Function GetField(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, Members).GetValue(target)
+    End Function
+
+    Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        target.GetType().GetField(name, Members).SetValue(target, value)
+    End Sub
+
+    ' Calls a method that the type or one of its bases declares, whatever its access
+    Function CallMember(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Dim t As Type = target.GetType()
+        Do Until t.GetMethod(name, Members Or BindingFlags.DeclaredOnly) IsNot Nothing
+            t = t.BaseType
+        Loop
+        Return t.GetMethod(name, Members Or BindingFlags.DeclaredOnly).Invoke(target, args)
+    End Function
+
+    ' A click on a date of the form's calendar
+    Sub ClickDate(ByVal form As DateCalc.Form1, ByVal day As Date)
+        CallMember(form, "calendar_DateSelected", form.calendar, New DateRangeEventArgs(day.Date, day.Date))
+    End Sub
+
+    ' Runs the check on the validating handler and returns whether it refused the value
+    Function Refuses(ByVal target As Object, ByVal handler As String) As Boolean
+        Dim e As New ComponentModel.CancelEventArgs
+        CallMember(target, handler, target, e)
+        Return e.Cancel
+    End Function
+
+    ' Runs an action on the first open form of type T once it shows, while a modal loop runs
+    Sub WhenShown(Of T As Form)(ByVal action As Action(Of T))
+        Dim poll As New Timer With {.Interval = 100}
+        AddHandler poll.Tick, Sub()
+                                  Dim shown As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                  If shown IsNot Nothing AndAlso shown.Visible Then
+                                      poll.Stop()
+                                      action(shown)
+                                  End If
+                              End Sub
+        poll.Start()
+    End Sub
+
+End Module
