@@ -14,6 +14,17 @@ Module FormDriver
         Return form
     End Function
 
+    ' A Form1 loaded on these Settings.ini lines: with no removable drive its myDrive is "$BLANK$",
+    ' so it reads "$BLANK$Settings.ini" in the working folder
+    Function StartWithSettings(ByVal ParamArray lines() As String) As DateCalc.Form1
+        IO.File.WriteAllLines("$BLANK$Settings.ini", lines)
+        Try
+            Return StartForm()
+        Finally
+            IO.File.Delete("$BLANK$Settings.ini")
+        End Try
+    End Function
+
     ' Puts a loaded form into USB mode on a new temporary folder, which it returns
     Function UsbMode(ByVal form As DateCalc.Form1) As String
         Dim drive As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName()) & IO.Path.DirectorySeparatorChar
