@@ -69,7 +69,7 @@ Public Class Form1
                 strTotal = DateAdd(DateInterval.Day, intNum, e.Start.Date)
                 MySettings(5) = strTotal.ToLongDateString
                 If intNum < 0 Then plusOrMinus = " -" Else plusOrMinus = " +"
-                resultLabel.Text = e.Start.ToLongDateString() & plusOrMinus & CStr(intNum) & " days = " & strTotal.ToLongDateString()
+                resultLabel.Text = e.Start.ToLongDateString() & plusOrMinus & CStr(Math.Abs(intNum)) & " days = " & strTotal.ToLongDateString()
                 calendar.RemoveAllBoldedDates()
                 calendar.AddBoldedDate(strTotal)
                 calendar.UpdateBoldedDates()

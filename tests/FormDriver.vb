@@ -37,12 +37,21 @@ Module FormDriver
         Return drive
     End Function
 
+    ' The field that the type or one of its bases declares, whatever its access
+    Private Function FieldOf(ByVal target As Object, ByVal name As String) As FieldInfo
+        Dim t As Type = target.GetType()
+        Do Until t.GetField(name, Members) IsNot Nothing
+            t = t.BaseType
+        Loop
+        Return t.GetField(name, Members)
+    End Function
+
     Function GetField(ByVal target As Object, ByVal name As String) As Object
-        Return target.GetType().GetField(name, Members).GetValue(target)
+        Return FieldOf(target, name).GetValue(target)
     End Function
 
     Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
-        target.GetType().GetField(name, Members).SetValue(target, value)
+        FieldOf(target, name).SetValue(target, value)
     End Sub
 
     ' Calls a method that the type or one of its bases declares, whatever its access
@@ -52,6 +61,11 @@ Module FormDriver
             t = t.BaseType
         Loop
         Return t.GetMethod(name, Members Or BindingFlags.DeclaredOnly).Invoke(target, args)
+    End Function
+
+    ' The stored settings of a form, in their slots
+    Function Settings(ByVal form As DateCalc.Form1) As String()
+        Return CType(GetField(form, "MySettings"), String())
     End Function
 
     ' A click on a date of the form's calendar
@@ -66,11 +80,11 @@ Module FormDriver
         Return e.Cancel
     End Function
 
-    ' Runs an action on the first open form of type T once it shows, while a modal loop runs
+    ' Runs an action on the last opened form of type T once it shows, while a modal loop runs
     Sub WhenShown(Of T As Form)(ByVal action As Action(Of T))
         Dim poll As New Timer With {.Interval = 100}
         AddHandler poll.Tick, Sub()
-                                  Dim shown As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                  Dim shown As T = Application.OpenForms.OfType(Of T)().LastOrDefault()
                                   If shown IsNot Nothing AndAlso shown.Visible Then
                                       poll.Stop()
                                       action(shown)

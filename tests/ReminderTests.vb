@@ -6,6 +6,82 @@ Public Class ReminderTests
     Private ReadOnly today As String = Date.Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
 
     <Fact>
+    Public Sub OkStoresTheFourValues()
+        Dim form As Form1 = StartForm()
+        WhenShown(Of Dialog)(Sub(d)
+                                 d.reminderTextBox.Text = "Call home"
+                                 d.dateTextBox.Text = "24/12/2026"
+                                 d.soundTextBox.Text = "ding.wav"
+                                 d.TimeTextBox.Text = "15"
+                                 d.OK_Button.PerformClick()
+                             End Sub)
+        form.ReminderToolStripMenuItem.PerformClick()
+        Assert.Equal({"24/12/2026", " /Sound:ding.wav", "Call home", " /Time:15"}, Settings(form).Where(Function(v, slot) {1, 2, 7, 8}.Contains(slot)))
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DialogRulesAndCancelFromTheSummaryMenu()
+        Dim form As Form1 = StartForm()
+        SetField(form, "MySettings", {"False", "24/12/2026", " /Sound:ding.wav", "", "0", "", "0", "Call home", " /Time:15", "False", "SHOW"})
+        Dim refused As New List(Of Boolean), dateError As String = Nothing
+        WhenShown(Of Dialog)(Sub(d)
+                                 d.reminderTextBox.Text = New String("x"c, 49)
+                                 refused.Add(Refuses(d, "reminderTextBox_Validating"))
+                                 d.reminderTextBox.Text &= "x"
+                                 refused.Add(Refuses(d, "reminderTextBox_Validating"))
+                                 d.dateTextBox.Text = "31/02/2026"
+                                 refused.Add(Refuses(d, "dateTextBox_Validating"))
+                                 dateError = d.ErrorProvider1.GetError(d.dateTextBox)
+                                 d.dateTextBox.Text = "28/02/2026"
+                                 refused.Add(Refuses(d, "dateTextBox_Validating"))
+                                 For Each timeout As String In {"ten", "9", "10"}
+                                     d.TimeTextBox.Text = timeout
+                                     refused.Add(Refuses(d, "TimeTextBox_Validating"))
+                                 Next
+                                 d.Cancel_Button.PerformClick()
+                             End Sub)
+        form.ContextMenuStrip1.Show(form, New Drawing.Point(10, 10))
+        form.ContextMenuStrip1.Items.Cast(Of ToolStripItem).Single(Function(item) item.Text = "Reminder:").PerformClick()
+        Assert.Equal({False, True, True, False, True, True, False}, refused)
+        Assert.Equal("Date must be in dd/mm/year format.", dateError)
+        Assert.Equal({"", " ", "", " /Time:10"}, Settings(form).Where(Function(v, slot) {1, 2, 7, 8}.Contains(slot)))
+        Assert.Equal("Reminder values now reset to default.", form.resultLabel.Text)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SoundsAreTakenFromTheProgramFolderOnly()
+        Dim programFolder As String = IO.Path.GetDirectoryName(GetType(Form1).Assembly.Location)
+        Dim other As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".wav")
+        ' Mono's file dialog gives paths joined with "/", so the program folder joined with "\" is
+        ' not cut from a sound that is taken: the box shows its full path
+        Dim picks As New Dictionary(Of String, String) From {
+            {IO.Path.Combine(programFolder, "ding.wav"), IO.Path.Combine(programFolder, "ding.wav")},
+            {IO.Path.Combine(programFolder, "notes.txt"), "Error: only audio files can be selected for playing."},
+            {other, "Error: files can only be selected from default folder."}}
+        Dim form As Form1 = StartForm()
+        For Each pick As KeyValuePair(Of String, String) In picks
+            IO.File.WriteAllText(pick.Key, "")
+            Dim shown As String = Nothing
+            WhenShown(Of Dialog)(Sub(d)
+                                     ' The file dialog opens once the Sounds button is clicked
+                                     WhenShown(Of Form)(Sub(files)
+                                                            CType(GetField(d.OpenFileDialog1, "fileNameComboBox"), ComboBox).Text = pick.Key
+                                                            CType(GetField(d.OpenFileDialog1, "openSaveButton"), Button).PerformClick()
+                                                        End Sub)
+                                     d.browseButton.PerformClick()
+                                     shown = d.soundTextBox.Text & d.errorLabel.Text
+                                     d.Cancel_Button.PerformClick()
+                                 End Sub)
+            form.ReminderToolStripMenuItem.PerformClick()
+            IO.File.Delete(pick.Key)
+            Assert.Equal(pick.Value, shown)
+        Next
+        form.Close()
+    End Sub
+
+    <Fact>
     Public Sub DueReminderStartsEventTimerWithMessageSoundAndTimeout()
         Dim form As Form1 = StartWithSettings("Reminder|" & today, "Message|Call home", "RemParms| /Sound:ding.wav", "Timer| /Time:12")
         Dim timer As Process = Nothing, commandLine As String = ""
