@@ -178,8 +178,8 @@ Public Class Form1
     ' Checks for and sets various values at startup
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        ' Reset shares this handler with the radio buttons. ResetToolStripMenuItem.Pressed is what
-        ' tells the two apart.
+        ' Reset shares this handler with the radio buttons. The sender is what tells the two
+        ' apart: under Mono, ResetToolStripMenuItem.Pressed stays False for the Ctrl+R shortcut.
         AddHandler ResetToolStripMenuItem.Click, AddressOf defaultRadioButton_CheckedChanged
         ' This takes the drive root of the program folder, for example "E:\" from
         ' "E:\Tools\Dates". It has the same form as DriveInfo.Name and as the usbDict keys.
@@ -616,7 +616,7 @@ Public Class Form1
     Private Sub defaultRadioButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles boundaryRadioButton.Click, defaultRadioButton.Click, intervalRadioButton.Click
 
         ' On reset, writes one blank line to Dates.inf
-        If ResetToolStripMenuItem.Pressed = True Then
+        If sender Is ResetToolStripMenuItem Then
 
             If File.Exists(myDrive & "Dates.inf") Then
                 Try
@@ -652,7 +652,7 @@ Public Class Form1
         ' Re-enable or disable daysTextBox, and changes MenuStrip GUI items
         If defaultRadioButton.Checked = True Then
             ' A mode switch that is not a Reset keeps the current start date.
-            If ResetToolStripMenuItem.Pressed = False Then MySettings(3) = startDate.ToShortDateString
+            If sender IsNot ResetToolStripMenuItem Then MySettings(3) = startDate.ToShortDateString
 
             ' Changes "daysTextBox" to default value
             startLabel.Text = "Click a date and then enter a number of days to add/subtract."
