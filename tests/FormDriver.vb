@@ -87,7 +87,12 @@ Module FormDriver
                                   Dim shown As T = Application.OpenForms.OfType(Of T)().LastOrDefault()
                                   If shown IsNot Nothing AndAlso shown.Visible Then
                                       poll.Stop()
-                                      action(shown)
+                                      Try
+                                          action(shown)
+                                      Catch ex As Exception
+                                          ' Closing ends the modal loop, so the test fails instead of waiting
+                                          shown.Close()
+                                      End Try
                                   End If
                               End Sub
         poll.Start()

@@ -5,6 +5,11 @@ Public Class ReminderTests
 
     Private ReadOnly today As String = Date.Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
 
+    ' The reminder's date, sound, message and timeout slots
+    Private Function ReminderValues(ByVal form As Form1) As IEnumerable(Of String)
+        Return Settings(form).Where(Function(value, slot) {1, 2, 7, 8}.Contains(slot))
+    End Function
+
     <Fact>
     Public Sub OkStoresTheFourValues()
         Dim form As Form1 = StartForm()
@@ -16,7 +21,7 @@ Public Class ReminderTests
                                  d.OK_Button.PerformClick()
                              End Sub)
         form.ReminderToolStripMenuItem.PerformClick()
-        Assert.Equal({"24/12/2026", " /Sound:ding.wav", "Call home", " /Time:15"}, Settings(form).Where(Function(v, slot) {1, 2, 7, 8}.Contains(slot)))
+        Assert.Equal({"24/12/2026", " /Sound:ding.wav", "Call home", " /Time:15"}, ReminderValues(form))
         form.Close()
     End Sub
 
@@ -45,7 +50,7 @@ Public Class ReminderTests
         form.ContextMenuStrip1.Items.Cast(Of ToolStripItem).Single(Function(item) item.Text = "Reminder:").PerformClick()
         Assert.Equal({False, True, True, False, True, True, False}, refused)
         Assert.Equal("Date must be in dd/mm/year format.", dateError)
-        Assert.Equal({"", " ", "", " /Time:10"}, Settings(form).Where(Function(v, slot) {1, 2, 7, 8}.Contains(slot)))
+        Assert.Equal({"", " ", "", " /Time:10"}, ReminderValues(form))
         Assert.Equal("Reminder values now reset to default.", form.resultLabel.Text)
         form.Close()
     End Sub
