@@ -4,6 +4,7 @@ Imports DateCalc
 Public Class SettingsTests
 
     Private ReadOnly first As New Date(2026, 1, 1)
+    Private ReadOnly australian As New Globalization.CultureInfo("en-AU")
 
     <Fact>
     Public Sub ExitWritesTheSettingsClosesTheLogAndWritesTheLaunchersOnce()
@@ -15,7 +16,7 @@ Public Class SettingsTests
         ClickDate(form, first.AddDays(9))
         form.ExitToolStripMenuItem.PerformClick()
 
-        Assert.Equal({"Save|False", "Reminder|", "RemParms|", "StartDate|" & Date.Today.ToString("d/MM/yyyy"), "Counter|0", "EndDate|",
+        Assert.Equal({"Save|False", "Reminder|", "RemParms|", "StartDate|" & Date.Today.ToString("d", australian), "Counter|0", "EndDate|",
                       "Running|10", "Message|", "Timer| /Time:10", "Minimize|False", "Hide|SHOW"}, IO.File.ReadAllLines(drive & "Settings.ini"))
         Assert.Equal(New String("-"c, 79), IO.File.ReadAllLines(drive & "Dates.inf").Last())
         Assert.Equal({"TargetPath=%windir%\system32\wscript.exe", "Arguments=//E:vbscript Start_HFV.adm """ & Mid(programFolder, 4) & "\DateCalc.exe""",
@@ -49,7 +50,7 @@ Public Class SettingsTests
         ClickDate(form, first.AddDays(9))
         form.ExitToolStripMenuItem.PerformClick()
         Dim saved() As String = IO.File.ReadAllLines(drive & "Settings.ini")
-        Assert.Equal({"Save|True", "StartDate|1/01/2026", "Counter|5", "EndDate|Tuesday, 6 January 2026", "Running|10", "Minimize|True"},
+        Assert.Equal({"Save|True", "StartDate|" & first.ToString("d", australian), "Counter|5", "EndDate|Tuesday, 6 January 2026", "Running|10", "Minimize|True"},
                      saved.Where(Function(line, slot) {0, 3, 4, 5, 6, 9}.Contains(slot)))
         ' Saved values keep the log's session open
         Assert.NotEqual(New String("-"c, 79), IO.File.ReadAllLines(drive & "Dates.inf").Last())
