@@ -6,6 +6,19 @@ Module FormDriver
 
     Private Const Members As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
 
+    ' The dashed line that heads and closes sessions in Dates.inf
+    Friend ReadOnly LogSeparator As New String("-"c, 79)
+
+    ' The folder that DateCalc.exe runs from
+    Friend ReadOnly ProgramFolder As String = IO.Path.GetDirectoryName(GetType(DateCalc.Form1).Assembly.Location)
+
+    ' A new, empty temporary folder
+    Function NewFolder() As String
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        IO.Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
     ' A Form1 that has been shown and loaded
     Function StartForm() As DateCalc.Form1
         Dim form As New DateCalc.Form1
@@ -27,8 +40,7 @@ Module FormDriver
 
     ' Puts a loaded form into USB mode on a new temporary folder, which it returns
     Function UsbMode(ByVal form As DateCalc.Form1) As String
-        Dim drive As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName()) & IO.Path.DirectorySeparatorChar
-        IO.Directory.CreateDirectory(drive)
+        Dim drive As String = NewFolder() & IO.Path.DirectorySeparatorChar
         SetField(form, "startLocation", "USB")
         SetField(form, "myDrive", drive)
         form.LogCheckBox.Enabled = True

@@ -6,8 +6,7 @@ Public Class HelpTests
     <Fact>
     Public Sub ContentsOpensDatesChmFromTheProgramFolder()
         ' A help viewer that records what it is asked to open
-        Dim temp As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
-        IO.Directory.CreateDirectory(temp)
+        Dim temp As String = NewFolder()
         Dim viewer As String = IO.Path.Combine(temp, "viewer")
         Dim opened As String = IO.Path.Combine(temp, "opened")
         IO.File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "echo ""$@"" >> """ & opened & """" & vbLf)
@@ -20,13 +19,12 @@ Public Class HelpTests
             If IO.File.Exists(opened) Then Exit For
             Threading.Thread.Sleep(100)
         Next
-        Dim folder As String = IO.Path.GetDirectoryName(GetType(Form1).Assembly.Location)
-        Assert.Equal({folder & "/Dates.chm"}, IO.File.ReadAllLines(opened))
+        Assert.Equal({ProgramFolder & "/Dates.chm"}, IO.File.ReadAllLines(opened))
 
         ' Mono's Help.ShowHelpIndex starts no viewer: the index is handed the same file
         form.HelpProvider1.HelpNamespace = Nothing
         form.IndexToolStripMenuItem.PerformClick()
-        Assert.Equal(folder & "\Dates.chm", form.HelpProvider1.HelpNamespace)
+        Assert.Equal(ProgramFolder & "\Dates.chm", form.HelpProvider1.HelpNamespace)
         form.Close()
     End Sub
 

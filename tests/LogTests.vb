@@ -3,7 +3,6 @@ Imports DateCalc
 ' Jobs 4 (interval calculator), 5 (reset), 6 (delete log), 7 (Windows calculator) and 9 (view log)
 Public Class LogTests
 
-    Private Const Separator As String = "-------------------------------------------------------------------------------"
     Private ReadOnly first As New Date(2026, 1, 1), tenth As New Date(2026, 1, 10)
 
     ' Clicks the two dates of an interval
@@ -26,7 +25,7 @@ Public Class LogTests
         ClickPair(form, first, tenth)
         Assert.Equal("There are 10" & between, form.resultLabel.Text)
         ClickPair(form, tenth, tenth.AddDays(4))
-        Assert.Equal({"Start Date                   Interval   Total   End Date", Separator,
+        Assert.Equal({"Start Date                   Interval   Total   End Date", LogSeparator,
                       "Thursday, 1 January 2026    " & vbTab & "    9" & vbTab & "     " & vbTab & "Saturday, 10 January 2026",
                       "Thursday, 1 January 2026    " & vbTab & "  +10" & vbTab & " (10)" & vbTab & "Saturday, 10 January 2026",
                       "Saturday, 10 January 2026   " & vbTab & "   +5" & vbTab & " (15)" & vbTab & "Wednesday, 14 January 2026"},
@@ -58,8 +57,8 @@ Public Class LogTests
         form.ResetToolStripMenuItem.PerformClick()
         form.ResetToolStripMenuItem.PerformClick()
         ' One separator under the header, and one closing the session however often Reset is used
-        Assert.Equal(Separator, IO.File.ReadAllLines(drive & "Dates.inf").Last())
-        Assert.Equal(2, IO.File.ReadAllLines(drive & "Dates.inf").Count(Function(line) line = Separator))
+        Assert.Equal(LogSeparator, IO.File.ReadAllLines(drive & "Dates.inf").Last())
+        Assert.Equal(2, IO.File.ReadAllLines(drive & "Dates.inf").Count(Function(line) line = LogSeparator))
         Assert.Equal(0, GetField(form, "counter"))
         Assert.Equal(0, GetField(form, "strStoreTotal"))
         Assert.Equal(Date.Today, GetField(form, "startDate"))

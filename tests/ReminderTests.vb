@@ -57,13 +57,12 @@ Public Class ReminderTests
 
     <Fact>
     Public Sub SoundsAreTakenFromTheProgramFolderOnly()
-        Dim programFolder As String = IO.Path.GetDirectoryName(GetType(Form1).Assembly.Location)
-        Dim other As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".wav")
+        Dim other As String = IO.Path.Combine(NewFolder(), "ding.wav")
         ' Mono's file dialog gives paths joined with "/", so the program folder joined with "\" is
         ' not cut from a sound that is taken: the box shows its full path
         Dim picks As New Dictionary(Of String, String) From {
-            {IO.Path.Combine(programFolder, "ding.wav"), IO.Path.Combine(programFolder, "ding.wav")},
-            {IO.Path.Combine(programFolder, "notes.txt"), "Error: only audio files can be selected for playing."},
+            {IO.Path.Combine(ProgramFolder, "ding.wav"), IO.Path.Combine(ProgramFolder, "ding.wav")},
+            {IO.Path.Combine(ProgramFolder, "notes.txt"), "Error: only audio files can be selected for playing."},
             {other, "Error: files can only be selected from default folder."}}
         Dim form As Form1 = StartForm()
         For Each pick As KeyValuePair(Of String, String) In picks
@@ -107,7 +106,7 @@ Public Class ReminderTests
         Next
         Assert.NotNull(timer)
         timer.Kill()
-        Assert.EndsWith(IO.Path.GetDirectoryName(GetType(Form1).Assembly.Location) & "\EventTimer.exe /Name:Reminder /Top: Call home /Sound:ding.wav /Time:12 ",
+        Assert.EndsWith(ProgramFolder & "\EventTimer.exe /Name:Reminder /Top: Call home /Sound:ding.wav /Time:12 ",
                         commandLine)
         Assert.Equal("", form.resultLabel.Text)
         form.Close()

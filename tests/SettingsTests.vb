@@ -10,7 +10,6 @@ Public Class SettingsTests
     Public Sub ExitWritesTheSettingsClosesTheLogAndWritesTheLaunchersOnce()
         Dim form As Form1 = StartForm()
         Dim drive As String = UsbMode(form)
-        Dim programFolder As String = GetField(form, "myLocation")
         form.boundaryRadioButton.PerformClick()
         ClickDate(form, first)
         ClickDate(form, first.AddDays(9))
@@ -18,8 +17,8 @@ Public Class SettingsTests
 
         Assert.Equal({"Save|False", "Reminder|", "RemParms|", "StartDate|" & Date.Today.ToString("d", australian), "Counter|0", "EndDate|",
                       "Running|10", "Message|", "Timer| /Time:10", "Minimize|False", "Hide|SHOW"}, IO.File.ReadAllLines(drive & "Settings.ini"))
-        Assert.Equal(New String("-"c, 79), IO.File.ReadAllLines(drive & "Dates.inf").Last())
-        Assert.Equal({"TargetPath=%windir%\system32\wscript.exe", "Arguments=//E:vbscript Start_HFV.adm """ & Mid(programFolder, 4) & "\DateCalc.exe""",
+        Assert.Equal(LogSeparator, IO.File.ReadAllLines(drive & "Dates.inf").Last())
+        Assert.Equal({"TargetPath=%windir%\system32\wscript.exe", "Arguments=//E:vbscript Start_HFV.adm """ & Mid(ProgramFolder, 4) & "\DateCalc.exe""",
                       "IconLocation=%windir%\system32\Shell32.dll,20", "Description=Starts Dates Calculator."}, IO.File.ReadAllLines(drive & "Start_Dates.lnk"))
         Dim script() As String = IO.File.ReadAllLines(drive & "Start_HFV.adm")
         Assert.StartsWith("'System file to start Dates & HFV.", script(0))
@@ -53,7 +52,7 @@ Public Class SettingsTests
         Assert.Equal({"Save|True", "StartDate|" & first.ToString("d", australian), "Counter|5", "EndDate|Tuesday, 6 January 2026", "Running|10", "Minimize|True"},
                      saved.Where(Function(line, slot) {0, 3, 4, 5, 6, 9}.Contains(slot)))
         ' Saved values keep the log's session open
-        Assert.NotEqual(New String("-"c, 79), IO.File.ReadAllLines(drive & "Dates.inf").Last())
+        Assert.NotEqual(LogSeparator, IO.File.ReadAllLines(drive & "Dates.inf").Last())
 
         Dim nextStart As Form1 = StartWithSettings(saved)
         ' Load minimizes the window in the same branch; with no window manager under Xvfb, X keeps it

@@ -5,10 +5,10 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartsForm1AsMainFormInComputerMode()
-        Dim mainForm As Object = CallMember(Global.DateCalc.My.MyProject.Application, "get_MainForm")
-        Assert.Null(mainForm)
-        CallMember(Global.DateCalc.My.MyProject.Application, "OnCreateMainForm")
-        Assert.IsType(Of Form1)(CallMember(Global.DateCalc.My.MyProject.Application, "get_MainForm"))
+        Dim application As Object = Global.DateCalc.My.MyProject.Application
+        Assert.Null(CallMember(application, "get_MainForm"))
+        CallMember(application, "OnCreateMainForm")
+        Assert.IsType(Of Form1)(CallMember(application, "get_MainForm"))
 
         Dim form As Form1 = StartForm()
         Assert.Equal("en-AU", Threading.Thread.CurrentThread.CurrentCulture.Name)
