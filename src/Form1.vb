@@ -134,7 +134,7 @@ Public Class Form1
                     addBoundaries = CStr(DateDiff(DateInterval.Day, date1, date2))
 
                     ' Adds day boundaries
-                    If boundaryRadioButton.Checked Then
+                    If boundaryRadioButton.Checked And date2 >= date1 Then
                         ' Including both end days adds one, so the 9 above becomes 10. Only these
                         ' inclusive intervals are added to the running total that is saved as
                         ' "Running".
@@ -154,9 +154,9 @@ Public Class Form1
                     calendar.RemoveAllBoldedDates()
                     calendar.UpdateBoldedDates()
 
-                    ' A negative interval means the second date is earlier than the first, and it
-                    ' is not logged.
-                    If CDbl(addBoundaries) < 0 Then
+                    ' A second date earlier than the first is an error: it is not logged, and it
+                    ' leaves the running total as it was.
+                    If date2 < date1 Then
                         resultLabel.Text = "Error: End date must be later than Start date."
                         Return
                     Else

@@ -42,6 +42,18 @@ Public Class LogTests
         Assert.Equal("Error: End date must be later than Start date.", form.resultLabel.Text)
         Assert.False(IO.File.Exists(drive & "Dates.inf"))
         Assert.Empty(form.calendar.BoldedDates)
+        ' With the boundary days, end-first pairs one day apart or more leave the total as it was
+        form.boundaryRadioButton.PerformClick()
+        ClickPair(form, first, tenth)
+        For Each start As Date In {first.AddDays(1), tenth}
+            ClickPair(form, start, first)
+            Assert.Equal("Error: End date must be later than Start date.", form.resultLabel.Text)
+        Next
+        ClickPair(form, first, first.AddDays(1))
+        ' Under the two header lines: the first good pair, then the last one
+        Dim log() As String = IO.File.ReadAllLines(drive & "Dates.inf")
+        Assert.Equal(4, log.Length)
+        Assert.EndsWith(vbTab & "   +2" & vbTab & " (12)" & vbTab & "Friday, 2 January 2026", log.Last())
         form.Close()
     End Sub
 
