@@ -36,9 +36,11 @@ Module EventTimer
                                     closer.Start()
                                     If sound <> "" Then
                                         Try
-                                            ' A relative path is taken from this program's own folder
-                                            Dim soundFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, sound)
-                                            Call New Media.SoundPlayer(soundFile).Play()
+                                            ' A relative path is taken from this program's own folder, and the
+                                            ' file is loaded here, where a missing one is caught
+                                            Dim player As New Media.SoundPlayer(IO.Path.Combine(Application.StartupPath, sound))
+                                            player.Load()
+                                            player.Play()
                                         Catch ex As Exception
                                             ' A sound that cannot be played leaves the reminder silent
                                         End Try
