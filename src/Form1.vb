@@ -557,40 +557,45 @@ Public Class Form1
             Dim intCount As Integer = 0
             Try
 
-                ' Creates the launcher script and shortcut, if absent
-                Dim myMenuFile As String = myDrive & "Start_HFV.adm"
+                ' The launchers are written in a Try of their own, so that a launcher that cannot be
+                ' written still leaves the settings below written.
+                Try
+                    ' Creates the launcher script and shortcut, if absent
+                    Dim myMenuFile As String = myDrive & "Start_HFV.adm"
 
-                ' Checks if it has already been created by HFV
-                If Not File.Exists(myDrive & "Start_Dates.lnk") Then
+                    ' Checks if it has already been created by HFV
+                    If Not File.Exists(myDrive & "Start_Dates.lnk") Then
 
-                    ' Creates a shortcut file on the drive with an icon consistent with other HFV launchers
-                    Dim shell As New IWshRuntimeLibrary.WshShell
-                    With CType(shell.CreateShortcut(myDrive & "Start_Dates.lnk"), IWshRuntimeLibrary.WshShortcut)
-                        ' wscript runs the .adm file as VBScript because of the //E:vbscript
-                        ' switch, not because of its file extension.
-                        .TargetPath = "%windir%\system32\wscript.exe"
+                        ' Creates a shortcut file on the drive with an icon consistent with other HFV launchers
+                        Dim shell As New IWshRuntimeLibrary.WshShell
+                        With CType(shell.CreateShortcut(myDrive & "Start_Dates.lnk"), IWshRuntimeLibrary.WshShortcut)
+                            ' wscript runs the .adm file as VBScript because of the //E:vbscript
+                            ' switch, not because of its file extension.
+                            .TargetPath = "%windir%\system32\wscript.exe"
 
-                        ' Mid(myLocation, 4) removes the drive root so the shortcut stores a
-                        ' drive-relative path. The script then puts its own drive letter in front
-                        ' of it, so the shortcut keeps working when the stick gets a different
-                        ' letter.
-                        .Arguments = "//E:vbscript Start_HFV.adm """ & Mid(myLocation, 4) & "\DateCalc.exe"""
-                        .IconLocation = "%windir%\system32\Shell32.dll,20"
-                        .Description = "Starts Dates Calculator."
-                        .Save()
-                    End With
+                            ' Mid(myLocation, 4) removes the drive root so the shortcut stores a
+                            ' drive-relative path. The script then puts its own drive letter in front
+                            ' of it, so the shortcut keeps working when the stick gets a different
+                            ' letter.
+                            .Arguments = "//E:vbscript Start_HFV.adm """ & Mid(myLocation, 4) & "\DateCalc.exe"""
+                            .IconLocation = "%windir%\system32\Shell32.dll,20"
+                            .Description = "Starts Dates Calculator."
+                            .Save()
+                        End With
 
-                    ' Writes script to file
-                    If File.Exists(myMenuFile) Then
-                        ' The script was saved as read-only at 530, so its attributes must be
-                        ' cleared before it can be deleted and rewritten.
-                        File.SetAttributes(myMenuFile, FileAttributes.Normal)
-                        File.Delete(myMenuFile)
+                        ' Writes script to file
+                        If File.Exists(myMenuFile) Then
+                            ' The script was saved as read-only at 530, so its attributes must be
+                            ' cleared before it can be deleted and rewritten.
+                            File.SetAttributes(myMenuFile, FileAttributes.Normal)
+                            File.Delete(myMenuFile)
+                        End If
+                        File.WriteAllLines(myMenuFile, scriptLines)
+                        File.SetAttributes(myMenuFile, FileAttributes.ReadOnly Or FileAttributes.Hidden Or FileAttributes.System)
+
                     End If
-                    File.WriteAllLines(myMenuFile, scriptLines)
-                    File.SetAttributes(myMenuFile, FileAttributes.ReadOnly Or FileAttributes.Hidden Or FileAttributes.System)
-
-                End If
+                Catch ex As Exception
+                End Try
 
                 Do
                     sw.WriteLine(MySettings(intCount).ToString)

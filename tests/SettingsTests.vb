@@ -33,6 +33,13 @@ Public Class SettingsTests
         again.Close()
         Assert.False(IO.File.Exists(drive & "Start_HFV.adm"))
         Assert.Equal(11, IO.File.ReadAllLines(drive & "Settings.ini").Length)
+
+        ' A shortcut that cannot be written leaves the settings written all the same
+        Dim blocked As Form1 = StartForm()
+        Dim other As String = UsbMode(blocked)
+        IO.Directory.CreateDirectory(other & "Start_Dates.lnk")
+        blocked.Close()
+        Assert.Equal(11, IO.File.ReadAllLines(other & "Settings.ini").Length)
     End Sub
 
     <Fact>
