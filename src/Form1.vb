@@ -658,6 +658,10 @@ Public Class Form1
         If defaultRadioButton.Checked = True Then
             ' A mode switch that is not a Reset keeps the current start date.
             If sender IsNot ResetToolStripMenuItem Then MySettings(3) = startDate.ToShortDateString
+            ' RestoreValues reads the counter and running total back from their slots, so they
+            ' are stored first: a click on the checked button or a deleted log keeps them current.
+            MySettings(4) = counter.ToString
+            MySettings(6) = strStoreTotal.ToString
 
             ' Changes "daysTextBox" to default value
             startLabel.Text = "Click a date and then enter a number of days to add/subtract."

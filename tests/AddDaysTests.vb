@@ -18,6 +18,9 @@ Public Class AddDaysTests
         Assert.Equal(today.AddDays(5).ToLongDateString & " -3 days = " & today.AddDays(2).ToLongDateString, form.resultLabel.Text)
         Assert.Equal({today.AddDays(2)}, form.calendar.BoldedDates)
         Assert.Equal(2, GetField(form, "counter"))
+        ' A click on the checked Add or Subtract Days button keeps the counter
+        form.defaultRadioButton.PerformClick()
+        Assert.Equal(2, GetField(form, "counter"))
         form.Close()
     End Sub
 

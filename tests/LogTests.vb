@@ -86,6 +86,9 @@ Public Class LogTests
         ClickPair(form, first, tenth)
         form.deleteToolStripMenuItem.PerformClick()
         Assert.False(IO.File.Exists(drive & "Dates.inf"))
+        ' Through Add or Subtract Days and back, the total stays restarted
+        form.defaultRadioButton.PerformClick()
+        form.boundaryRadioButton.PerformClick()
         ClickPair(form, first, first.AddDays(1))
         Assert.EndsWith(vbTab & "   +2" & vbTab & "  (2)" & vbTab & "Friday, 2 January 2026", IO.File.ReadAllLines(drive & "Dates.inf").Last())
         form.Close()
