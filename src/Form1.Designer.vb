@@ -200,7 +200,7 @@ Partial Class Form1
         'CalcToolStripMenuItem
         '
         Me.CalcToolStripMenuItem.Name = "CalcToolStripMenuItem"
-        Me.CalcToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.CalcToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.L), System.Windows.Forms.Keys)
         Me.CalcToolStripMenuItem.Size = New System.Drawing.Size(170, 22)
         Me.CalcToolStripMenuItem.Text = "C&alculator"
         Me.CalcToolStripMenuItem.ToolTipText = "Windows Calculator"
@@ -213,7 +213,7 @@ Partial Class Form1
         'ExitToolStripMenuItem
         '
         Me.ExitToolStripMenuItem.Name = "ExitToolStripMenuItem"
-        Me.ExitToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.X), System.Windows.Forms.Keys)
+        Me.ExitToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.F4), System.Windows.Forms.Keys)
         Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(170, 22)
         Me.ExitToolStripMenuItem.Text = "E&xit"
         '
@@ -242,7 +242,7 @@ Partial Class Form1
         'ContentsToolStripMenuItem
         '
         Me.ContentsToolStripMenuItem.Name = "ContentsToolStripMenuItem"
-        Me.ContentsToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.C), System.Windows.Forms.Keys)
+        Me.ContentsToolStripMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F1
         Me.ContentsToolStripMenuItem.Size = New System.Drawing.Size(167, 22)
         Me.ContentsToolStripMenuItem.Text = "&Contents"
         '
@@ -256,7 +256,7 @@ Partial Class Form1
         'AboutToolStripMenuItem
         '
         Me.AboutToolStripMenuItem.Name = "AboutToolStripMenuItem"
-        Me.AboutToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.A), System.Windows.Forms.Keys)
+        Me.AboutToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.B), System.Windows.Forms.Keys)
         Me.AboutToolStripMenuItem.Size = New System.Drawing.Size(167, 22)
         Me.AboutToolStripMenuItem.Text = "&About . . ."
         '

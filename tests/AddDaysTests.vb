@@ -70,6 +70,10 @@ Public Class AddDaysTests
         Assert.Equal("", form.ErrorProvider1.GetError(form.daysTextBox))
         form.daysTextBox.Text = "-12"
         Assert.False(Refuses(form, "daysTextBox_Validating"))
+        ' Ctrl+X, as the box hands it on to the form's menus, is left to the box to cut
+        Dim cut As Message = Message.Create(form.daysTextBox.Handle, &H100, New IntPtr(Keys.X), IntPtr.Zero)
+        Assert.False(CallMember(form.daysTextBox, "ProcessCmdKey", cut, Keys.Control Or Keys.X))
+        Assert.True(form.Visible)
         form.Close()
     End Sub
 
