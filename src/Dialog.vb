@@ -63,8 +63,6 @@ Public Class Dialog
         Else
             ErrorProvider1.Clear()
             e.Cancel = False
-            ' After a valid message, focus moves straight to the timeout box.
-            TimeTextBox.Focus()
         End If
     End Sub
 
@@ -79,8 +77,9 @@ Public Class Dialog
             Dim fname As String = OpenFileDialog1.FileName
             Application.DoEvents()
 
-            ' Only files under the program folder are accepted, compared without regard to case.
-            If Not fname.StartsWith(myLocation, StringComparison.CurrentCultureIgnoreCase) Then
+            ' Only files under the program folder are accepted, compared without regard to case. The
+            ' separator after the folder keeps out a sibling folder whose name only begins with it.
+            If Not fname.StartsWith(myLocation.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar, StringComparison.CurrentCultureIgnoreCase) Then
                 soundTextBox.Text = ""
                 errorLabel.Text = "Error: files can only be selected from default folder."
                 System.Media.SystemSounds.Beep.Play()

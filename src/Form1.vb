@@ -877,6 +877,7 @@ Public Class Form1
                 RemoveHandler conMenu.Click, AddressOf ReminderToolStripMenuItem_Click
             End If
         Next
+        myDialog.Dispose()
 
     End Sub
 

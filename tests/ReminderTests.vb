@@ -29,8 +29,12 @@ Public Class ReminderTests
     Public Sub DialogRulesAndCancelFromTheSummaryMenu()
         Dim form As Form1 = StartForm()
         SetField(form, "MySettings", {"False", "24/12/2026", " /Sound:ding.wav", "", "0", "", "0", "Call home", " /Time:15", "False", "SHOW"})
-        Dim refused As New List(Of Boolean), dateError As String = Nothing
+        Dim refused As New List(Of Boolean), dateError As String = Nothing, tabbedTo As Control = Nothing
         WhenShown(Of Dialog)(Sub(d)
+                                 ' Tab from a valid message goes on to the next box, the date's
+                                 d.reminderTextBox.Focus()
+                                 d.SelectNextControl(d.reminderTextBox, True, True, True, True)
+                                 tabbedTo = d.ActiveControl
                                  d.reminderTextBox.Text = New String("x"c, 49)
                                  refused.Add(Refuses(d, "reminderTextBox_Validating"))
                                  d.reminderTextBox.Text &= "x"
@@ -48,6 +52,7 @@ Public Class ReminderTests
                              End Sub)
         form.ContextMenuStrip1.Show(form, New Drawing.Point(10, 10))
         form.ContextMenuStrip1.Items.Cast(Of ToolStripItem).Single(Function(item) item.Text = "Reminder:").PerformClick()
+        Assert.Equal("dateTextBox", tabbedTo.Name)
         Assert.Equal({False, True, True, False, True, True, False}, refused)
         Assert.Equal("Date must be in dd/mm/year format.", dateError)
         Assert.Equal({"", " ", "", " /Time:10"}, ReminderValues(form))
