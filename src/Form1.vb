@@ -20,7 +20,6 @@ Public Class Form1
     Dim strStoreTotal As Integer = 0
     Dim i As Integer = 0
     Dim dateToUse As Date = Nothing
-    Dim j As Integer = 0
     Dim scriptLines(69) As String
     Dim MyCulture As Globalization.CultureInfo
     Dim lang As String = My.Application.Culture.EnglishName
@@ -47,11 +46,9 @@ Public Class Form1
 
             ' Increments or reset the counter
             Dim intNum As Integer
-            counter = counter
             Dim firstDate As Date
             ' Checks if first highlighted date must be reset
             For Each firstDate In calendar.BoldedDates
-                firstDate = firstDate
             Next
             Dim plusOrMinus As String = ""
 
@@ -205,7 +202,7 @@ Public Class Form1
         Try
             For Each drive As DriveInfo In drives
                 If drive.DriveType = DriveType.Removable And drive.IsReady And attributes Then
-                    If appPath = drive.Name.ToString Then
+                    If appPath = drive.Name Then
                         startLocation = "USB"
                         LogCheckBox.Enabled = True
                         baseCheckBox.Enabled = True
@@ -598,7 +595,7 @@ Public Class Form1
                 End Try
 
                 Do
-                    sw.WriteLine(MySettings(intCount).ToString)
+                    sw.WriteLine(MySettings(intCount))
                     intCount += 1
                 Loop Until intCount > 10 'Increment to match index.
                 File.SetAttributes(myDrive & "Settings.ini", FileAttributes.Hidden)
@@ -737,9 +734,7 @@ Public Class Form1
         End Try
 
         ' Reads counter value
-        If Integer.TryParse(MySettings(4), counter) Then
-            counter = CType(MySettings(4), Integer)
-        Else
+        If Not Integer.TryParse(MySettings(4), counter) Then
             counter = 0
         End If
         strStoreTotal = CType(MySettings(6), Integer)
@@ -747,8 +742,7 @@ Public Class Form1
         ' Reads endDate value
         If MySettings(5) <> "" Then
             Try
-                Dim endDate As Date = Nothing
-                endDate = CDate(MySettings(5))
+                Dim endDate As Date = CDate(MySettings(5))
                 calendar.SetDate(endDate)
                 eSaved = endDate
                 calendar.AddBoldedDate(endDate)
@@ -842,8 +836,7 @@ Public Class Form1
             ' after today.
             If eSaved.Date > Date.Now.Date Then
                 myDialog.dateTextBox.Text = eSaved.ToShortDateString
-                For Each ctl As Object In ContextMenuStrip1.Items
-                    Dim conMenu As ToolStripMenuItem = CType(ctl, ToolStripMenuItem)
+                For Each conMenu As ToolStripMenuItem In ContextMenuStrip1.Items
                     If conMenu.ToString = "Reminder:" Then conMenu.ShortcutKeyDisplayString = eSaved.ToLongDateString
                 Next
             End If
@@ -869,8 +862,7 @@ Public Class Form1
         End If
 
         ' Removes the event handler from the context menu item
-        For Each ctl As Object In ContextMenuStrip1.Items
-            Dim conMenu As ToolStripMenuItem = CType(ctl, ToolStripMenuItem)
+        For Each conMenu As ToolStripMenuItem In ContextMenuStrip1.Items
             If conMenu.ToString = "Reminder:" Then
                 ' This handler is also attached to the context-menu "Reminder:" item at 868, and
                 ' it detaches itself after each use.
@@ -953,8 +945,7 @@ Public Class Form1
         Loop Until intLoadi > 7
 
         ' Adds appropriate text to ToolTip
-        For Each ctl As Object In ContextMenuStrip1.Items
-            Dim conMenu As ToolStripMenuItem = CType(ctl, ToolStripMenuItem)
+        For Each conMenu As ToolStripMenuItem In ContextMenuStrip1.Items
             If conMenu.ToString = "Reminder:" Then
                 AddHandler conMenu.Click, AddressOf ReminderToolStripMenuItem_Click
                 conMenu.ToolTipText = "Click to display settings"
