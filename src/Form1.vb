@@ -7,7 +7,7 @@ Imports Microsoft.VisualBasic ' VB methods
 Public Class Form1
 
     Dim counter As Integer
-    Dim strTotal As Date
+    Dim resultDate As Date
     Dim selectedDate As Date
     ''' <summary>
     ''' This field initializer runs before Form1_Load changes the culture. The round trip through
@@ -17,7 +17,7 @@ Public Class Form1
     Dim myLocation As String = My.Application.Info.DirectoryPath
     Dim strTag As String = ""
     Dim lines(1) As String
-    Dim strStoreTotal As Integer = 0
+    Dim runningTotal As Integer = 0
     Dim i As Integer = 0
     Dim dateToUse As Date = Nothing
     Dim scriptLines(69) As String
@@ -63,15 +63,15 @@ Public Class Form1
                 counter = 0
             Else
                 ' Adds values and displays results
-                strTotal = DateAdd(DateInterval.Day, intNum, e.Start.Date)
-                MySettings(5) = strTotal.ToLongDateString
+                resultDate = DateAdd(DateInterval.Day, intNum, e.Start.Date)
+                MySettings(5) = resultDate.ToLongDateString
                 If intNum < 0 Then plusOrMinus = " -" Else plusOrMinus = " +"
-                resultLabel.Text = e.Start.ToLongDateString() & plusOrMinus & CStr(Math.Abs(intNum)) & " days = " & strTotal.ToLongDateString()
+                resultLabel.Text = e.Start.ToLongDateString() & plusOrMinus & CStr(Math.Abs(intNum)) & " days = " & resultDate.ToLongDateString()
                 calendar.RemoveAllBoldedDates()
-                calendar.AddBoldedDate(strTotal)
+                calendar.AddBoldedDate(resultDate)
                 calendar.UpdateBoldedDates()
-                calendar.SetDate(strTotal)
-                eSaved = strTotal
+                calendar.SetDate(resultDate)
+                eSaved = resultDate
                 MySettings(3) = startDate.ToShortDateString()
 
                 ' Stores value in Counter if first highlighted date = current date
@@ -110,7 +110,7 @@ Public Class Form1
 
             Dim dates As New ArrayList
             Dim date1 As Date, date2 As Date
-            Dim thisResult As String, addBoundaries As String
+            Dim thisResult As String, intervalDays As String
 
             For Each d As Date In calendar.BoldedDates
 
@@ -128,17 +128,17 @@ Public Class Form1
                     thisResult = ""
                     ' DateDiff counts from the first date to the second. For example, start day 1
                     ' and end day 10 give 9.
-                    addBoundaries = CStr(DateDiff(DateInterval.Day, date1, date2))
+                    intervalDays = CStr(DateDiff(DateInterval.Day, date1, date2))
 
                     ' Adds day boundaries
                     If boundaryRadioButton.Checked And date2 >= date1 Then
                         ' Including both end days adds one, so the 9 above becomes 10. Only these
                         ' inclusive intervals are added to the running total that is saved as
                         ' "Running".
-                        addBoundaries += 1
+                        intervalDays += 1
                         strTag = "+"
-                        strStoreTotal = strStoreTotal + CDbl(addBoundaries)
-                        thisResult = strStoreTotal.ToString
+                        runningTotal = runningTotal + CDbl(intervalDays)
+                        thisResult = runningTotal.ToString
                         MySettings(6) = thisResult
 
                         ' If not added, then this has no effect on final running totals
@@ -159,8 +159,8 @@ Public Class Form1
                     Else
                         ' Inclusive intervals are logged with a "+" tag and the running total.
                         ' Exclusive intervals are logged with neither.
-                        WriteToLog(date1, (strTag & addBoundaries), thisResult, date2)
-                        resultLabel.Text = "There are " & addBoundaries & " days between " & date1.ToShortDateString & " and " & date2.ToShortDateString
+                        WriteToLog(date1, (strTag & intervalDays), thisResult, date2)
+                        resultLabel.Text = "There are " & intervalDays & " days between " & date1.ToShortDateString & " and " & date2.ToShortDateString
                     End If
 
                 End If
@@ -510,7 +510,7 @@ Public Class Form1
         MySettings(1) = "Reminder|" & MySettings(1)
         MySettings(2) = "RemParms|" & MySettings(2)
         MySettings(3) = "StartDate|" & startDate.ToShortDateString
-        MySettings(6) = "Running|" & strStoreTotal.ToString
+        MySettings(6) = "Running|" & runningTotal.ToString
         MySettings(7) = "Message|" & MySettings(7)
         MySettings(8) = "Timer|" & MySettings(8)
         If MinimizeBox.Checked = True Then
@@ -639,7 +639,7 @@ Public Class Form1
 
             ' Resets stored values
             counter = 0
-            strStoreTotal = 0
+            runningTotal = 0
             MySettings(3) = Date.Now.ToShortDateString
             startDate = Date.Now.ToShortDateString
             MySettings(4) = 0
@@ -658,7 +658,7 @@ Public Class Form1
             ' RestoreValues reads the counter and running total back from their slots, so they
             ' are stored first: a click on the checked button or a deleted log keeps them current.
             MySettings(4) = counter.ToString
-            MySettings(6) = strStoreTotal.ToString
+            MySettings(6) = runningTotal.ToString
 
             ' Changes "daysTextBox" to default value
             startLabel.Text = "Click a date and then enter a number of days to add/subtract."
@@ -672,7 +672,7 @@ Public Class Form1
         Else
             MySettings(3) = Date.Now.ToShortDateString
             MySettings(4) = counter.ToString
-            MySettings(6) = strStoreTotal.ToString
+            MySettings(6) = runningTotal.ToString
             startLabel.Text = "Select any two different dates to calculate the day interval"
             daysTextBox.Text = ""
             ' Interval mode uses only calendar clicks, so the days box is disabled.
@@ -737,7 +737,7 @@ Public Class Form1
         If Not Integer.TryParse(MySettings(4), counter) Then
             counter = 0
         End If
-        strStoreTotal = CType(MySettings(6), Integer)
+        runningTotal = CType(MySettings(6), Integer)
 
         ' Reads endDate value
         If MySettings(5) <> "" Then
@@ -786,7 +786,7 @@ Public Class Form1
             File.Delete(myDrive & "Dates.inf")
         End If
         ' The running total only describes the log, so it restarts with it.
-        strStoreTotal = 0
+        runningTotal = 0
     End Sub
 
 
@@ -916,12 +916,12 @@ Public Class Form1
 
         ' Sets up images for string labels
         Dim myUserImage As Image = My.Resources.user.ToBitmap
-        Dim myErrorImage As Image = My.Resources.help.ToBitmap
+        Dim myHelpImage As Image = My.Resources.help.ToBitmap
 
         ' Sets string labels
         Dim strReminder As String = MySettings(1)
         Dim myVersion As String = My.Application.Info.Version.ToString
-        Dim strButton As String = My.User.Name.Replace(My.Computer.Name & "\", "") ' Removes Computer name if it exists
+        Dim userName As String = My.User.Name.Replace(My.Computer.Name & "\", "") ' Removes Computer name if it exists
         Dim wasDate As Date
 
         'Ensures that End Day is always blank on startup
@@ -933,14 +933,14 @@ Public Class Form1
         Else
             strReminder = Nothing
         End If
-        ItemString = {myVersion, strButton, authority, lang, startDate.ToLongDateString, MySettings(5), counter.ToString, strReminder}
-        ItemImage = {My.Resources.calendar, myUserImage, Nothing, Nothing, Nothing, Nothing, Nothing, myErrorImage}
+        ItemString = {myVersion, userName, authority, lang, startDate.ToLongDateString, MySettings(5), counter.ToString, strReminder}
+        ItemImage = {My.Resources.calendar, myUserImage, Nothing, Nothing, Nothing, Nothing, Nothing, myHelpImage}
 
         Dim intLoadi As Integer = 0
         Do
-            Dim strLabel As New ToolStripMenuItem(ItemName(intLoadi), ItemImage(intLoadi))
-            strLabel.ShortcutKeyDisplayString = ItemString(intLoadi)
-            ContextMenuStrip1.Items.Add(strLabel)
+            Dim summaryItem As New ToolStripMenuItem(ItemName(intLoadi), ItemImage(intLoadi))
+            summaryItem.ShortcutKeyDisplayString = ItemString(intLoadi)
+            ContextMenuStrip1.Items.Add(summaryItem)
             intLoadi = intLoadi + 1
         Loop Until intLoadi > 7
 
@@ -1002,8 +1002,8 @@ Public Class Form1
                 ' For example, "USBSTOR\DISK&VEN_ABC&PROD_DEF\123&0" gives "ABC&PROD_DEF\123",
                 ' which has no CDROM or DISK prefix, so both interfaces of one device get the same
                 ' key.
-                Dim lastBackslash As Integer = myDeviceID.LastIndexOf("&")
-                Dim uniqueDeviceID As String = Mid(myDeviceID, 1, lastBackslash)
+                Dim lastAmpersand As Integer = myDeviceID.LastIndexOf("&")
+                Dim uniqueDeviceID As String = Mid(myDeviceID, 1, lastAmpersand)
                 Dim vendorID() As String = Split(uniqueDeviceID, "&VEN_")
                 Dim uniqueID As String = vendorID(1)
                 Dim uniqueCaption As String = CStr(manDrive("Caption"))
@@ -1029,20 +1029,20 @@ Public Class Form1
                 Dim strPNPDeviceID As String = Nothing
 
                 ' Splits each Array in the Collection
-                Dim vendorID() As String = Split(strDeviceID(intCount), "*")
+                Dim deviceParts() As String = Split(strDeviceID(intCount), "*")
 
                 ' From the longest available array, tag the unique PnPDeviceId and CdDriveName ...
-                If vendorID(0).Length > vendorID(2).Length Then
+                If deviceParts(0).Length > deviceParts(2).Length Then
                     ' Backslashes are doubled because WQL string literals treat "\" as an escape
                     ' character.
-                    strUsbDeviceID = Replace(vendorID(0), "\", "\\")
-                    strPNPDeviceID = Replace(vendorID(2), "\", "\\")
+                    strUsbDeviceID = Replace(deviceParts(0), "\", "\\")
+                    strPNPDeviceID = Replace(deviceParts(2), "\", "\\")
                 Else
-                    strUsbDeviceID = Replace(vendorID(2), "\", "\\")
-                    strPNPDeviceID = Replace(vendorID(0), "\", "\\")
+                    strUsbDeviceID = Replace(deviceParts(2), "\", "\\")
+                    strPNPDeviceID = Replace(deviceParts(0), "\", "\\")
                 End If
                 ' ... and read in the device caption
-                Dim strCaption As String = vendorID(1)
+                Dim strCaption As String = deviceParts(1)
 
                 ' Get the Disk drive partition data with the Win32_DiskDrive method
                 Dim u3Search2 As New System.Management.ManagementObjectSearcher("SELECT * From Win32_DiskDrive WHERE  PNPDeviceID = '" & strPNPDeviceID & "'")

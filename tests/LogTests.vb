@@ -72,7 +72,7 @@ Public Class LogTests
         Assert.Equal(LogSeparator, IO.File.ReadAllLines(drive & "Dates.inf").Last())
         Assert.Equal(2, IO.File.ReadAllLines(drive & "Dates.inf").Count(Function(line) line = LogSeparator))
         Assert.Equal(0, GetField(form, "counter"))
-        Assert.Equal(0, GetField(form, "strStoreTotal"))
+        Assert.Equal(0, GetField(form, "runningTotal"))
         Assert.Equal(Date.Today, GetField(form, "startDate"))
         Assert.Equal({Date.Today}, form.calendar.BoldedDates)
         form.Close()

@@ -70,7 +70,7 @@ Public Class SettingsTests
         CallMember(nextStart, "RestoreValues")
         Assert.Equal(first, GetField(nextStart, "startDate"))
         Assert.Equal(5, GetField(nextStart, "counter"))
-        Assert.Equal(10, GetField(nextStart, "strStoreTotal"))
+        Assert.Equal(10, GetField(nextStart, "runningTotal"))
         Assert.Equal({first.AddDays(5)}, nextStart.calendar.BoldedDates)
         nextStart.Close()
     End Sub
