@@ -27,7 +27,7 @@ Public Class Form1
     ''' <summary>
     ''' Settings slots: 0 Save, 1 Reminder, 2 RemParms, 3 StartDate, 4 Counter, 5 EndDate, 6
     ''' Running, 7 Message, 8 Timer, 9 Minimize, 10 Hide. Settings.ini is written in this index
-    ''' order, and the loop at 534 expects exactly eleven entries.
+    ''' order, and the loop in Form1_FormClosing expects exactly eleven entries.
     ''' </summary>
     Dim MySettings() As String = {False, Nothing, "", Date.Now.ToShortDateString(), 0, Date.Now.ToLongDateString, 0, Nothing, " /Time:10", "False", "SHOW"}
     Dim eSaved As Date = Nothing
@@ -254,7 +254,7 @@ Public Class Form1
 
                         ' Only the text between the first and second "|" is kept as the value. A
                         ' value that contains "|" would be cut short, which is why the reminder
-                        ' message has its pipes replaced at 771.
+                        ' message has its pipes replaced when the Reminder dialog is confirmed.
                         Dim strText() As String = Split(strLine, "|")
                         Dim strWhat As String = strText(0)
 
@@ -582,8 +582,8 @@ Public Class Form1
 
                         ' Writes script to file
                         If File.Exists(myMenuFile) Then
-                            ' The script was saved as read-only at 530, so its attributes must be
-                            ' cleared before it can be deleted and rewritten.
+                            ' An earlier exit saved the script as read-only, so its
+                            ' attributes must be cleared before it can be deleted and rewritten.
                             File.SetAttributes(myMenuFile, FileAttributes.Normal)
                             File.Delete(myMenuFile)
                         End If
@@ -864,8 +864,8 @@ Public Class Form1
         ' Removes the event handler from the context menu item
         For Each conMenu As ToolStripMenuItem In ContextMenuStrip1.Items
             If conMenu.ToString = "Reminder:" Then
-                ' This handler is also attached to the context-menu "Reminder:" item at 868, and
-                ' it detaches itself after each use.
+                ' This handler is also attached to the "Reminder:" item when the context menu
+                ' opens, and it detaches itself after each use.
                 RemoveHandler conMenu.Click, AddressOf ReminderToolStripMenuItem_Click
             End If
         Next
