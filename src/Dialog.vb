@@ -44,8 +44,8 @@ Public Class Dialog
         Dim thisDate As Date = CDate("06/07/2008")
         ' CDate reads this string in the current culture: day-first cultures see 6 July, giving
         ' day 6; month-first cultures see June 7, giving 7.
-        Dim WeekOfyear As Integer = DatePart(DateInterval.Day, thisDate)
-        If WeekOfyear = 6 Then
+        Dim dayOfMonth As Integer = DatePart(DateInterval.Day, thisDate)
+        If dayOfMonth = 6 Then
             infoLabel.Text = "(dd/mm/year)"
         Else
             infoLabel.Text = "(mm/dd/year)"
@@ -53,10 +53,8 @@ Public Class Dialog
     End Sub
 
     Private Sub reminderTextBox_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles reminderTextBox.Validating
-        Dim tempString As String = reminderTextBox.Text
-        Dim textLength As Integer = tempString.Length
         ' Up to 49 characters pass; 50 or more are refused.
-        If textLength > 49 Then
+        If reminderTextBox.Text.Length > 49 Then
             System.Media.SystemSounds.Beep.Play()
             e.Cancel = True
             ErrorProvider1.SetError(Me.reminderTextBox, "Maximum text length exceeded (49 characters)")
@@ -83,10 +81,10 @@ Public Class Dialog
                 soundTextBox.Text = ""
                 errorLabel.Text = "Error: files can only be selected from default folder."
                 System.Media.SystemSounds.Beep.Play()
-            ElseIf fname.ToLower.EndsWith(".exe", StringComparison.CurrentCultureIgnoreCase) _
-                Or fname.ToLower.EndsWith(".chm", StringComparison.CurrentCultureIgnoreCase) _
-                Or fname.ToLower.EndsWith(".inf", StringComparison.CurrentCultureIgnoreCase) _
-                 Or fname.ToLower.EndsWith(".txt", StringComparison.CurrentCultureIgnoreCase) Then
+            ElseIf fname.EndsWith(".exe", StringComparison.CurrentCultureIgnoreCase) _
+                Or fname.EndsWith(".chm", StringComparison.CurrentCultureIgnoreCase) _
+                Or fname.EndsWith(".inf", StringComparison.CurrentCultureIgnoreCase) _
+                 Or fname.EndsWith(".txt", StringComparison.CurrentCultureIgnoreCase) Then
                 soundTextBox.Text = ""
                 errorLabel.Text = "Error: only audio files can be selected for playing."
                 System.Media.SystemSounds.Beep.Play()
@@ -104,14 +102,14 @@ Public Class Dialog
     End Sub
 
     Private Sub TimeTextBox_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TimeTextBox.Validating
-        Dim timetemp As Integer
+        Dim seconds As Integer
         ' Confirms that the value is an Integer and not a null reference.
-        If Not Integer.TryParse(TimeTextBox.Text, timetemp) Then
+        If Not Integer.TryParse(TimeTextBox.Text, seconds) Then
             System.Media.SystemSounds.Beep.Play()
             e.Cancel = True
             ErrorProvider1.SetError(Me.TimeTextBox, "Time must be an integer")
 
-        ElseIf timetemp < 10 Then
+        ElseIf seconds < 10 Then
             ' Whole numbers of 10 or more pass; anything below 10 is refused.
             System.Media.SystemSounds.Beep.Play()
             e.Cancel = True
